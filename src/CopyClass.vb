@@ -29,9 +29,15 @@ Public Class CopyClass
     Private Const LOG_FILE As String = "BackupLog.txt"
 
     'A delegate object is a pointer to a function/subroutine in another program... this delegate 'points' at the main form's 'Update' sub
-    Private Delegate Sub CallClientCopy(ByVal ThreadName As String, ByVal FilesRemaining As Long, ByVal Message As String)
-    Private Delegate Sub CallClientCount(ByVal ThreadName As String, ByVal TotalFiles As Long, ByVal TotalFolders As Long, _
-                                        ByVal Files As Long, ByVal Message As String)
+    Private Delegate Sub CallClientCopy(ByVal ThreadName As String, ByVal CopiedFiles As Long, ByVal Message As String)
+    Private Delegate Sub CallClientCount(ByVal ThreadName As String, ByVal Files As Long, ByVal TotalFiles As Long, _
+                                        ByVal Directories As Long, ByVal Message As String)
+
+    Public Sub New(ByVal ClientApp As MainForm)
+        _clientApp = ClientApp
+        _callClientCopy = AddressOf ClientApp.Update
+        _callClientCount = AddressOf ClientApp.Update
+    End Sub
 
 
     Public Sub CopyFiles()
