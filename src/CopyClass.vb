@@ -93,7 +93,7 @@ Public Class CopyClass
                     ' FromPath "C:\Src" and file "C:\Src\a\b.txt", Mid starts at 7 and takes
                     ' 14-6-5=3 characters, giving "\a\". This needs FromPath to be a prefix of
                     ' FullName with no trailing separator.
-                    Dim PathPart As String = ToPath & "" & Mid(_fileName, Len(FromPath) + 1, Len(_fileName) - Len(FromPath) - Len(FoundFile.Name))
+                    Dim PathPart As String = ToPath & Mid(_fileName, Len(FromPath) + 1, Len(_fileName) - Len(FromPath) - Len(FoundFile.Name))
 
                     'Does the Dir exist on the To Path?
                     If (Directory.Exists(PathPart) = False) Then
@@ -134,7 +134,7 @@ Public Class CopyClass
             Catch Ex As Exception
                 ' A failure is logged and the loop moves on. If a subfolder cannot be listed, that
                 ' whole subtree is skipped.
-                WriteLog(Ex.Message.ToString)
+                WriteLog(Ex.Message)
             End Try
 
         Next ' foundfile
@@ -176,7 +176,7 @@ Public Class CopyClass
                 End If
 
             Catch Ex As Exception
-                WriteLog(Ex.Message.ToString)
+                WriteLog(Ex.Message)
             End Try
         Next ' founddfile
 
