@@ -114,9 +114,7 @@ Public Class CopyClass
                     ' A file is skipped only when both last-write times are exactly equal. A
                     ' destination copy that is older or newer is overwritten.
                     If IO.File.Exists(FullToPath) Then
-                        Dim A As DateTime = IO.File.GetLastWriteTime(_fileName)
-                        Dim B As DateTime = IO.File.GetLastWriteTime(FullToPath)
-                        If A = B Then
+                        If IO.File.GetLastWriteTime(_fileName) = IO.File.GetLastWriteTime(FullToPath) Then
                             Perform = False
                         End If
                     End If
