@@ -41,7 +41,7 @@ Public Class CopyClass
 
 
     Public Sub CopyFiles()
-        'by passing the thread name in the CallCleint function, we can call this method
+        'by passing the thread name in the CallClient function, we can call this method
         'as either the copy or count thread.
         If Thread.CurrentThread.Name = Nothing Then 'Determine the current thread
             ' A thread's name can be set only once. A thread already named anything other than
@@ -176,7 +176,7 @@ Public Class CopyClass
             Catch Ex As Exception
                 WriteLog(Ex.Message)
             End Try
-        Next ' founddfile
+        Next ' foundfile
 
     End Sub
 
